@@ -39,7 +39,7 @@ Public Class Form1
             Dim intDateSub As Integer
             ' IntputDate returns exactly three strings, used below as year, month and day.
             j = 0
-            For Each wDate In IntputDate()
+            For Each wDate In MyTextWork.IntputDate()
                 vDate(j) = wDate
                 j += 1
             Next wDate
@@ -629,112 +629,6 @@ label1:
     Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
-
-    ''' <summary>
-    ''' Builds the three date parts from the licence, outer and inner files. It returns all "0" when
-    ''' the licence file is empty and all "1" when all three files carry their test marker.
-    ''' </summary>
-    Private Function IntputDate() As String()
-        Dim strSRet(2) As String
-        Dim iLicFlg, iLicFlg2, iLicFlg3 As Integer
-
-        iLicFlg = 0
-        iLicFlg2 = 0
-        iLicFlg3 = 0
-
-        '<ライセンスデータ読み込み>
-        sArrayL = File.ReadAllLines(sFilePathL, System.Text.Encoding.Default)
-        ReDim Preserve sArrayL(0)
-
-
-        If sArrayL(0) = "" Then  'テキストデータ無し
-            strSRet(0) = 0
-            strSRet(1) = 0
-            strSRet(2) = 0
-
-        ElseIf Strings.Right(Strings.Left(sArrayL(0), 3), 1) = 1 Then  'テストキー用
-            ' The test marker alone only sets a flag. The "1" result also needs the markers of the
-            ' other two files checked below.
-            iLicFlg = 1
-        Else
-
-            Dim sKeyWork1, sKeyWork2, sKeyWork3 As String
-            Dim sKeyWork4, sKeyWork5, sKeyWork6 As String
-            Dim sKeyWork7, sKeyWork8 As String
-
-            sKeyWork1 = Strings.Right(Strings.Left(sArrayL(0), 3), 1)   '日付キー１
-            sKeyWork2 = Strings.Right(Strings.Left(sArrayL(0), 18), 1)  '日付キー２
-            sKeyWork3 = Strings.Right(Strings.Left(sArrayL(0), 42), 1)  '日付キー３
-            sKeyWork4 = Strings.Right(Strings.Left(sArrayL(0), 53), 1)  '日付キー４
-
-            sKeyWork5 = Strings.Right(Strings.Left(sArrayL(0), 9), 1)   '使用回数キー１
-            sKeyWork6 = Strings.Right(Strings.Left(sArrayL(0), 25), 1)  '使用回数キー２
-
-            sKeyWork7 = Strings.Right(Strings.Left(sArrayL(0), 38), 1)   '使用キー種別１
-            sKeyWork8 = Strings.Right(Strings.Left(sArrayL(0), 63), 1)  '使用キー種別２
-
-            Dim strDate, strPayCnt, strKeyKind As String
-            ' Digits that fail these checks are replaced by fixed defaults, so the result always
-            ' has the same shape.
-            If (sKeyWork1 = "2") And
-                (sKeyWork2 = "1" Or sKeyWork2 = "0") Then
-
-                strDate = sKeyWork1 & sKeyWork2 & sKeyWork3 & sKeyWork4
-
-            Else
-                strDate = "2002"
-            End If
-            If sKeyWork5 = "0" Or
-                sKeyWork5 = "1" Then
-                strPayCnt = sKeyWork5 & sKeyWork6
-            Else
-                strPayCnt = "02"
-            End If
-            If sKeyWork7 = "0" Or
-                sKeyWork7 = "1" Or
-                sKeyWork7 = "2" Or
-                sKeyWork7 = "3" Then
-                strKeyKind = sKeyWork7 & sKeyWork8
-            Else
-                strKeyKind = "02"
-            End If
-            strSRet(0) = strDate
-            strSRet(1) = strPayCnt
-            strSRet(2) = strKeyKind
-
-        End If
-
-        '<外形データ読み込み> 
-        sArrayF = File.ReadAllLines(sFilePathF, System.Text.Encoding.Default)
-        ' Only the first line of each file is examined.
-        ReDim Preserve sArrayF(0)
-        If sArrayF(0) = "" Then  'テキストデータ無し
-            iLicFlg2 = 0
-        ElseIf Strings.Right(Strings.Left(sArrayF(0), 5), 1) = 5 Then
-            iLicFlg2 = 1
-        End If
-
-        '<内形データ読み込み>
-        sArrayI = File.ReadAllLines(sFilePathI, System.Text.Encoding.Default)
-        ReDim Preserve sArrayI(0)
-        If sArrayI(0) = "" Then  'テキストデータ無し
-            iLicFlg3 = 0
-        ElseIf Strings.Right(Strings.Left(sArrayI(0), 7), 1) = 7 Then
-            iLicFlg3 = 1
-        End If
-
-        ' All three test markers must be present together before the test date is returned.
-        If (iLicFlg = 1 And iLicFlg2 = 1 And iLicFlg3 = 1) Then
-
-            strSRet(0) = 1
-            strSRet(1) = 1
-            strSRet(2) = 1
-
-        End If
-
-        Return strSRet
-
-    End Function
 
     ''' <summary>
     ''' Writes fresh licence, outer and inner files stamped with today's date.
