@@ -63,16 +63,19 @@ Public Module SolidWork
     'ブリッジ stA-stB が使えるか(外側の点が繋ぎ目でなく、どの辺とも交わらず接しない)
     Private Function JdgBridge(stA As Point, stB As Point, lstRange As List(Of Point), lstHole As List(Of List(Of Point))) As Boolean
         If lstRange.FindAll(Function(p) p.Equals(stB)).Count > 1 Then Return False
-        For Each lstLoop As List(Of Point) In lstHole.Concat({lstRange})
-            For r As Integer = 0 To lstLoop.Count - 1
-                Dim stP As Point = lstLoop(r), stQ As Point = lstLoop((r + 1) Mod lstLoop.Count)
-                If Not (stP.Equals(stA) Or stQ.Equals(stA) Or stP.Equals(stB) Or stQ.Equals(stB)) AndAlso
-                   MyCal.JdgLineIntSec(stA.ptX, stA.ptY, stB.ptX, stB.ptY, stP.ptX, stP.ptY, stQ.ptX, stQ.ptY) Then
-                    Return False
-                End If
-            Next r
-        Next lstLoop
-        Return True
+        Return Not lstHole.Concat({lstRange}).Any(Function(lstLoop) JdgLineToLoop(stA, stB, lstLoop))
+    End Function
+
+    '線分 stA-stB が、stA・stB を端に持たない領域の辺と交わるか接する
+    Private Function JdgLineToLoop(stA As Point, stB As Point, lstLoop As IList(Of Point)) As Boolean
+        For r As Integer = 0 To lstLoop.Count - 1
+            Dim stP As Point = lstLoop(r), stQ As Point = lstLoop((r + 1) Mod lstLoop.Count)
+            If Not (stP.Equals(stA) Or stQ.Equals(stA) Or stP.Equals(stB) Or stQ.Equals(stB)) AndAlso
+               MyCal.JdgLineIntSec(stA.ptX, stA.ptY, stB.ptX, stB.ptY, stP.ptX, stP.ptY, stQ.ptX, stQ.ptY) Then
+                Return True
+            End If
+        Next r
+        Return False
     End Function
 
     'stRange4 を耳切りで三角形に分割し stPolyline2 に格納(n 点で n - 2 個できれば intSansya = 1)
@@ -103,21 +106,20 @@ Public Module SolidWork
         intSansya = If(t = stRange4.Length - 2, 1, 0)
     End Sub
 
-    '三角形 stA-stB-stC が耳か(stB が凸で、残りの点が中にも辺上にもない。面積0は耳とする)
+    '三角形 stA-stB-stC が耳か(stB が凸で、中に点が無く、対角線 stA-stC が辺と交わらない。面積0は耳とする)
     Private Function JdgEar(stA As Point, stB As Point, stC As Point, iSign As Integer, stRange4() As Point, lstIdx As List(Of Integer)) As Boolean
         Dim d As Double = iSign * Calculation2D.Cross(stA.ptX, stA.ptY, stB.ptX, stB.ptY, stC.ptX, stC.ptY)
         If d < -dEps Then Return False
         If d <= dEps Then Return True
-        For Each i As Integer In lstIdx
-            Dim stQ As Point = stRange4(i)
-            If Not (stQ.Equals(stA) Or stQ.Equals(stB) Or stQ.Equals(stC)) AndAlso
-               iSign * Calculation2D.Cross(stA.ptX, stA.ptY, stB.ptX, stB.ptY, stQ.ptX, stQ.ptY) >= -dEps AndAlso
-               iSign * Calculation2D.Cross(stB.ptX, stB.ptY, stC.ptX, stC.ptY, stQ.ptX, stQ.ptY) >= -dEps AndAlso
-               iSign * Calculation2D.Cross(stC.ptX, stC.ptY, stA.ptX, stA.ptY, stQ.ptX, stQ.ptY) >= -dEps Then
+        Dim lstLoop As List(Of Point) = lstIdx.Select(Function(i) stRange4(i)).ToList()
+        For Each stQ As Point In lstLoop
+            If iSign * Calculation2D.Cross(stA.ptX, stA.ptY, stB.ptX, stB.ptY, stQ.ptX, stQ.ptY) > dEps AndAlso
+               iSign * Calculation2D.Cross(stB.ptX, stB.ptY, stC.ptX, stC.ptY, stQ.ptX, stQ.ptY) > dEps AndAlso
+               iSign * Calculation2D.Cross(stC.ptX, stC.ptY, stA.ptX, stA.ptY, stQ.ptX, stQ.ptY) > dEps Then
                 Return False
             End If
-        Next i
-        Return True
+        Next stQ
+        Return Not JdgLineToLoop(stA, stC, lstLoop)
     End Function
 
     '符号付き面積(左回りで正)
