@@ -7,7 +7,7 @@ Public Class Calculation2D
 
     Public BoundX1(), BoundY1(), BoundX2(), BoundY2() As Double
 
-    Const dEps As Double = 0.000001
+    Friend Const dEps As Double = 0.000001
 
     '境界線 ic + 1 本分の領域を用意
     Public Shared Sub LineBoundary(ic As Integer)

@@ -5,8 +5,6 @@ Imports ClassLibraryThings.Const格納場所
 ''' </summary>
 Public Module SolidWork
 
-    Const dEps As Double = 0.000001
-
     '内側の各領域を、どの辺とも交わらないブリッジで外側に繋ぎ、stRange2 に一周の領域を作る
     'iF = 0:最短のブリッジ、iF = 1:試行 j ごとに繋ぐ順とブリッジを変える
     Public Sub SolidMake(ByRef bllMake As Boolean, [iF] As Integer, j As Integer)
@@ -109,13 +107,13 @@ Public Module SolidWork
     '三角形 stA-stB-stC が耳か(stB が凸で、中に点が無く、対角線 stA-stC が辺と交わらない。面積0は耳とする)
     Private Function JdgEar(stA As Point, stB As Point, stC As Point, iSign As Integer, stRange4() As Point, lstIdx As List(Of Integer)) As Boolean
         Dim d As Double = iSign * Calculation2D.Cross(stA.ptX, stA.ptY, stB.ptX, stB.ptY, stC.ptX, stC.ptY)
-        If d < -dEps Then Return False
-        If d <= dEps Then Return True
+        If d < -Calculation2D.dEps Then Return False
+        If d <= Calculation2D.dEps Then Return True
         Dim lstLoop As List(Of Point) = lstIdx.Select(Function(i) stRange4(i)).ToList()
         For Each stQ As Point In lstLoop
-            If iSign * Calculation2D.Cross(stA.ptX, stA.ptY, stB.ptX, stB.ptY, stQ.ptX, stQ.ptY) > dEps AndAlso
-               iSign * Calculation2D.Cross(stB.ptX, stB.ptY, stC.ptX, stC.ptY, stQ.ptX, stQ.ptY) > dEps AndAlso
-               iSign * Calculation2D.Cross(stC.ptX, stC.ptY, stA.ptX, stA.ptY, stQ.ptX, stQ.ptY) > dEps Then
+            If iSign * Calculation2D.Cross(stA.ptX, stA.ptY, stB.ptX, stB.ptY, stQ.ptX, stQ.ptY) > Calculation2D.dEps AndAlso
+               iSign * Calculation2D.Cross(stB.ptX, stB.ptY, stC.ptX, stC.ptY, stQ.ptX, stQ.ptY) > Calculation2D.dEps AndAlso
+               iSign * Calculation2D.Cross(stC.ptX, stC.ptY, stA.ptX, stA.ptY, stQ.ptX, stQ.ptY) > Calculation2D.dEps Then
                 Return False
             End If
         Next stQ
