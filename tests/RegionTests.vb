@@ -34,10 +34,10 @@ Public Class RegionTests
 
     <Fact>
     Sub InvalidInnerRingsAreRefused()
-        '2つ目の領域が外側の辺と交わる: 番号を示し、No で外側を残して再入力
+        '2つ目(1つ目より短い)の領域の閉じる辺が外側の辺と交わる: 番号を示し、No で外側を残して再入力
         Dim sDir As String = NewDir(sTrial.Concat({sStored}).ToArray())
-        Dim sOut As String = RunJw(sDir, sMake, "/P", "hq" & vbLf & "pl" & vbLf & " 20 20" & vbLf & " 60 20" & vbLf & " 60 60" & vbLf & "#" & vbLf &
-                                   "pl" & vbLf & " 250 150" & vbLf & " 350 150" & vbLf & " 350 180" & vbLf & "#", "OK;OK;No;Button1")
+        Dim sOut As String = RunJw(sDir, sMake, "/P", "hq" & vbLf & "pl" & vbLf & " 20 20" & vbLf & " 60 20" & vbLf & " 60 60" & vbLf & " 20 60" & vbLf & "#" & vbLf &
+                                   "pl" & vbLf & " 20 150" & vbLf & " 150 20" & vbLf & " 280 150" & vbLf & "#", "OK;OK;No;Button1")
         Assert.Contains("境界線上にあります。No.2", sOut)
         Assert.Contains("入力確認: 再度、内側の領域を入力して下さい。", sOut)
         Assert.Equal(16, File.ReadAllLines(Path.Combine(sDir, "DATA2.ini")).Length)

@@ -51,12 +51,12 @@ Public Class Form1
 
                     'lc文字があった場合
                     If Microsoft.VisualBasic.Left(InfoSTR, 2) = "lc" Then
-                        ' The last matching line wins. "lc3" converts its last character to 3; a
-                        ' 5-character line converts its last three; other lengths give -1.
-                        ' Non-numeric text throws, and with no "lc" line Num stays 0, writing
-                        ' "lc0".
+                        ' The last matching line wins. A line under 5 characters converts what
+                        ' follows "lc" ("lc12" gives 12, a bare "lc" gives -1); a 5-character line
+                        ' converts its last three; other lengths give -1. Other non-numeric text
+                        ' throws, and with no "lc" line Num stays 0, writing "lc0".
                         If InfoSTR.Length < 5 Then
-                            Num = Microsoft.VisualBasic.Right(InfoSTR, 1)
+                            If Not Integer.TryParse(Microsoft.VisualBasic.Mid(InfoSTR, 3), Num) Then Num = -1
                         ElseIf InfoSTR.Length = 5 Then
                             Num = Microsoft.VisualBasic.Right(InfoSTR, 3)
                         Else

@@ -317,6 +317,12 @@ label1:
 
                     End If
 
+                    '短い領域は最後の点から始点へ閉じる
+                    If X1 = 0 And Y1 = 0 Then
+                        X1 = stPolylineIn(s, 0).ptX
+                        Y1 = stPolylineIn(s, 0).ptY
+                    End If
+
                     If (X = 0 And Y = 0) Or (X1 = 0 And Y1 = 0) Then
                         Exit For
                     Else
@@ -582,7 +588,7 @@ label1:
 
                     Loop
 
-                    If j = 20 Then
+                    If Not (bllMake And intSansya = 1) Then
                         MessageBox.Show("内側の領域算出に失敗しました。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
 

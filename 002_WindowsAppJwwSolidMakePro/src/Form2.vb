@@ -49,12 +49,12 @@ Public Class Form2
             '          「ファイル格納場所」Module1-31]
             Dim sMojiD3 As String
             sMojiD3 = Hairetsu.sArrayD3(0)  'G_M034
-            ' "lc" with under 5 characters keeps the last character as the line-colour number,
-            ' e.g. "lc 5" gives "5". A longer "lc" line that is not exactly 5 characters falls to
+            ' "lc" with under 5 characters keeps what follows it as the line-colour number,
+            ' e.g. "lc12" gives "12". A longer "lc" line that is not exactly 5 characters falls to
             ' the colour branch.
             If Strings.Left(sMojiD3, 2) = "lc" And sMojiD3.Length < 5 Then
-                Label1.Text = "線色番号：" & Strings.Right(sMojiD3, 1) 'G_M034
-                Hairetsu.iLnType = Strings.Right(sMojiD3, 1) 'G_iLnType
+                Label1.Text = "線色番号：" & Strings.Mid(sMojiD3, 3) 'G_M034
+                Hairetsu.iLnType = Strings.Mid(sMojiD3, 3) 'G_iLnType
                 win32Color = 16777215 'G_PColor
                 Hairetsu.LineClrFlg = True 'G_LineClrFlg
             ElseIf Strings.Left(sMojiD3, 2) = "lc" And sMojiD3.Length = 5 Then
@@ -65,7 +65,8 @@ Public Class Form2
                 Hairetsu.LineClrFlg = True 'G_LineClrFlg
             Else '"lc 12" 以外(D3.txtは任意の１行）
                 Hairetsu.ClrStr = Hairetsu.sArrayD3(0) 'G_M034を格納
-                win32Color = Hairetsu.ClrStr
+                '数値でなければ D.txt か既定の色のまま
+                If IsNumeric(Hairetsu.ClrStr) Then win32Color = Hairetsu.ClrStr
                 Hairetsu.LineClrFlg = False
             End If
         End If
@@ -84,7 +85,7 @@ Public Class Form2
         If Hairetsu.sArrayD(3 + i) = "" Then
             ColorDialog1.CustomColors = {&HFEFEFE, &HFFAAAA, &HFF8888, &HFF6666, &HFF4444, &HFF2222,
                                 &HAAFFAA, &H88FF88, &H66FF66, &H44FF44, &H22FF22, &HAAAAFF,
-                                &H8888FF, &H8888FF, &H4444FF, &H2222FF}
+                                &H8888FF, &H6666FF, &H4444FF, &H2222FF}
         Else
             ColorDialog1.CustomColors = {Hairetsu.sArrayD(3), Hairetsu.sArrayD(4), Hairetsu.sArrayD(5), Hairetsu.sArrayD(6), Hairetsu.sArrayD(7), Hairetsu.sArrayD(8),
                                         Hairetsu.sArrayD(9), Hairetsu.sArrayD(10), Hairetsu.sArrayD(11), Hairetsu.sArrayD(12), Hairetsu.sArrayD(13), Hairetsu.sArrayD(14),
