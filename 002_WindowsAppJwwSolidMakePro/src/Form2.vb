@@ -16,8 +16,6 @@ Public Class Form2
         ' files fall back to defaults.
         ReDim Preserve Hairetsu.sArrayD3(0)
 
-        Dim i As Integer
-        Dim NumR As Integer, NumG As Integer, NumB As Integer
         '前作業のまま使用することを考えて記述
         'テキストボックス１：D.txt(0行目）
         If Hairetsu.sArrayD(0) = "" Then
@@ -75,14 +73,11 @@ Public Class Form2
         Hairetsu.NumR = PictureBox1.BackColor.R
         Hairetsu.NumG = PictureBox1.BackColor.G
         Hairetsu.NumB = PictureBox1.BackColor.B
-        NumR = Hairetsu.NumR
-        NumG = Hairetsu.NumG
-        NumB = Hairetsu.NumB
         ' Same layout as Win32, e.g. R=255, G=99, B=71 gives 255 + 25344 + 4653056 = 4678655.
         ' Rebuilt from R, G and B, it is always 0 to 16777215.
-        Hairetsu.ClrStr = (NumR + (NumG * 256) + NumB * 256 * 256).ToString 'カラー文字列を得る'G_CrtSen=G_SiyouColor=G_M034
+        Hairetsu.ClrStr = (Hairetsu.NumR + (Hairetsu.NumG * 256) + Hairetsu.NumB * 256 * 256).ToString 'カラー文字列を得る'G_CrtSen=G_SiyouColor=G_M034
         '色選択ダイアログから選択する場合へ for Buton1 
-        If Hairetsu.sArrayD(3 + i) = "" Then
+        If Hairetsu.sArrayD(3) = "" Then
             ColorDialog1.CustomColors = {&HFEFEFE, &HFFAAAA, &HFF8888, &HFF6666, &HFF4444, &HFF2222,
                                 &HAAFFAA, &H88FF88, &H66FF66, &H44FF44, &H22FF22, &HAAAAFF,
                                 &H8888FF, &H6666FF, &H4444FF, &H2222FF}
@@ -103,17 +98,13 @@ Public Class Form2
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim NumB As Integer, NumG As Integer, NumR As Integer
         If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             PictureBox1.BackColor = ColorDialog1.Color
             'この色をdbColorに格納する [選択色を配列に格納]
             Hairetsu.NumR = ColorDialog1.Color.R    '255
             Hairetsu.NumG = ColorDialog1.Color.G    '99
             Hairetsu.NumB = ColorDialog1.Color.B    '71
-            NumR = Hairetsu.NumR 'G_NumR
-            NumG = Hairetsu.NumG 'G_NumG
-            NumB = Hairetsu.NumB 'G_NumB
-            Hairetsu.ClrStr = (NumR + (NumG * 256) + NumB * 256 * 256).ToString 'G_CrtSen
+            Hairetsu.ClrStr = (Hairetsu.NumR + (Hairetsu.NumG * 256) + Hairetsu.NumB * 256 * 256).ToString 'G_CrtSen
             Label1.Text = "" 'True Color 24Bit 背景色の黒=0 白=16777215
             ' Picking a colour leaves line-colour-number mode.
             Hairetsu.LineClrFlg = False 'G_LineClrFlg 線色番号の値(線色番号に変更)
