@@ -24,7 +24,6 @@ Public Class Form1
             Dim iUB As Integer
             iUB = UBound(sArrayJ)
 
-            Dim nTxtNum As Integer
             Dim nTxtFlag As Integer = 0
             Dim InfoSTR As String
             Dim Info As String
@@ -36,8 +35,7 @@ Public Class Form1
 
                 ' A later "lc10 " line overwrites an earlier one.
                 If Microsoft.VisualBasic.Left(InfoSTR, 5) = "lc10 " Then
-                    nTxtNum = InfoSTR.Length
-                    Info = Microsoft.VisualBasic.Right(InfoSTR, nTxtNum - 5)
+                    Info = Microsoft.VisualBasic.Right(InfoSTR, InfoSTR.Length - 5)
                     nTxtFlag = 1
                 End If
 
