@@ -1,4 +1,4 @@
-'J6 色の取得(001)、J7 001 の DATA3.ini で 002 の描画設定が開く
+'色の取得(001)、001 の DATA3.ini で 002 の描画設定が開く
 Public Class ColorTests
 
     Const sColorGet As String = "WindowsAppJwwSolidColorGet"

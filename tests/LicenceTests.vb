@@ -1,7 +1,7 @@
 Imports WindowsAppJwwSolidMakePro
 Imports ClassLibraryThings.Const格納場所
 
-'J5 ライセンスと試用
+'ライセンスと試用
 Public Class LicenceTests
 
     Const sMake As String = "WindowsAppJwwSolidMakePro"

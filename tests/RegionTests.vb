@@ -1,4 +1,4 @@
-'J1〜J4 ソリッドの中抜き(002)
+'ソリッドの中抜き(002)
 Public Class RegionTests
 
     Const sMake As String = "WindowsAppJwwSolidMakePro"
