@@ -323,7 +323,7 @@ label1:
                         Y1 = stPolylineIn(s, 0).ptY
                     End If
 
-                    If (X = 0 And Y = 0) Or (X1 = 0 And Y1 = 0) Then
+                    If X = 0 And Y = 0 Then
                         Exit For
                     Else
 
