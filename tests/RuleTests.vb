@@ -66,9 +66,10 @@ Public Class RuleTests
         Dim dArea As Double = 0
         For t As Integer = 0 To stPolyline2.GetUpperBound(0)
             Dim stA As Point = stPolyline2(t, 0), stB As Point = stPolyline2(t, 1), stC As Point = stPolyline2(t, 2)
-            dArea += TriArea(stA.ptX, stA.ptY, stB.ptX, stB.ptY, stC.ptX, stC.ptY)
+            Dim dTri As Double = TriArea(stA.ptX, stA.ptY, stB.ptX, stB.ptY, stC.ptX, stC.ptY)
+            dArea += dTri
             Dim dX As Double = (stA.ptX + stB.ptX + stC.ptX) / 3, dY As Double = (stA.ptY + stB.ptY + stC.ptY) / 3
-            If TriArea(stA.ptX, stA.ptY, stB.ptX, stB.ptY, stC.ptX, stC.ptY) > 0 Then
+            If dTri > 0 Then
                 SetBound(stOuter)
                 Assert.True(MyCal.JdgPntInPoly3(dX, dY))
                 SetBound(stHole1)
